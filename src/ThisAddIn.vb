@@ -5,8 +5,8 @@ Imports System
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Holds the cell-menu button, the task pane and the last right-clicked range that the send command
-''' reads.
+''' Holds the cell-menu button, the task pane and the range last selected or right-clicked, which the
+''' send commands read.
 ''' </summary>
 Public Class ThisAddIn
 
@@ -38,6 +38,7 @@ Public Class ThisAddIn
         writeToText.Caption() = "Send Sms(Jalnerel)"
         writeToText.Tag = "0"
         writeToText.Picture = getImage()
+        AddHandler Application.SheetSelectionChange, AddressOf OnChangeSelection
         ShowTaskPane(True)
     End Sub
 
@@ -123,6 +124,7 @@ Public Class ThisAddIn
                 val(0) = selection.Value2
                 Dim num As String = ReceiverNumbers.ValidateNumber(val(0))
                 If num <> String.Empty Then
+                    val(0) = num
                     selector.SendSms(val)
                 Else
                     MessageBox.Show("No Receiver Number selected", "Jalnerel Addin")
