@@ -46,6 +46,7 @@ Public Class HostFixture
         End While
     End Sub
 
+    ' Mono's MessageBox is a form that keeps its text in msgbox_text.
     Private Sub CloseMessageBoxes()
         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             messages.Add(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
