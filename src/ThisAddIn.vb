@@ -10,8 +10,8 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class ThisAddIn
 
-    Private WithEvents writeToText As Office.CommandBarButton
-    Private WithEvents selector As JalnerelSendSms
+    Private WithEvents sendSmsButton As Office.CommandBarButton
+    Private WithEvents sendSmsControl As JalnerelSendSms
     Friend WithEvents taskPane As Microsoft.Office.Tools.CustomTaskPane
     Private ribbon As ForecastRibbon
     Private selectedCells As Excel.Range
@@ -33,11 +33,11 @@ Public Class ThisAddIn
         Dim t As Office.MsoControlType = Office.MsoControlType.msoControlButton
         ' Before:=1 puts the button first in the cell context menu. Temporary:=True keeps it from
         ' being saved with Excel's command bars, so it is added again on each startup.
-        writeToText = CType(Application.CommandBars("Cell").Controls.Add(t, , , 1, True), Office.CommandBarButton)
-        writeToText.Style = Office.MsoButtonStyle.msoButtonIconAndCaption
-        writeToText.Caption() = "Send Sms(Jalnerel)"
-        writeToText.Tag = "0"
-        writeToText.Picture = getImage()
+        sendSmsButton = CType(Application.CommandBars("Cell").Controls.Add(t, , , 1, True), Office.CommandBarButton)
+        sendSmsButton.Style = Office.MsoButtonStyle.msoButtonIconAndCaption
+        sendSmsButton.Caption() = "Send Sms(Jalnerel)"
+        sendSmsButton.Tag = "0"
+        sendSmsButton.Picture = getImage()
         AddHandler Application.SheetSelectionChange, AddressOf OnChangeSelection
         ShowTaskPane(True)
     End Sub
@@ -70,11 +70,11 @@ Public Class ThisAddIn
     ''' The control and its pane are built once, on the first call; later calls only set visibility.
     ''' </summary>
     Friend Sub ShowTaskPane(ByVal display As Boolean)
-        If selector Is Nothing Then
-            selector = New JalnerelSendSms()
+        If sendSmsControl Is Nothing Then
+            sendSmsControl = New JalnerelSendSms()
             ' The control receives this add-in before it is placed in a pane.
-            selector.SetParentContain(Me)
-            taskPane = CustomTaskPanes.Add(selector, My.Settings.addinTitle)
+            sendSmsControl.SetParentContain(Me)
+            taskPane = CustomTaskPanes.Add(sendSmsControl, My.Settings.addinTitle)
         End If
         If taskPane IsNot Nothing Then
             taskPane.Visible = display
@@ -89,7 +89,7 @@ Public Class ThisAddIn
         selectedCells = Target
     End Sub
    
-    Private Sub writeToText_Click(ByVal Ctrl As Microsoft.Office.Core.CommandBarButton, ByRef CancelDefault As Boolean) Handles writeToText.Click
+    Private Sub sendSmsButton_Click(ByVal Ctrl As Microsoft.Office.Core.CommandBarButton, ByRef CancelDefault As Boolean) Handles sendSmsButton.Click
         ShowTaskPane(True)
 
         Dim selection As Excel.Range = selectedCells.Cells
@@ -113,7 +113,7 @@ Public Class ThisAddIn
                 Next
             Next
             If goodIndex > 0 Then
-                selector.SendSms(numbers)
+                sendSmsControl.SendSms(numbers)
             Else
                 MessageBox.Show("No Receiver Number selected", "Jalnerel Addin")
             End If
@@ -125,7 +125,7 @@ Public Class ThisAddIn
                 Dim num As String = ReceiverNumbers.ValidateNumber(val(0))
                 If num <> String.Empty Then
                     val(0) = num
-                    selector.SendSms(val)
+                    sendSmsControl.SendSms(val)
                 Else
                     MessageBox.Show("No Receiver Number selected", "Jalnerel Addin")
                 End If
@@ -182,7 +182,7 @@ Public Class ThisAddIn
                 Dim num As String = ReceiverNumbers.ValidateNumber(val(0))
                 If num <> String.Empty Then
                     val(0) = num
-                    selector.SendSms(val)
+                    sendSmsControl.SendSms(val)
                 Else
                     MessageBox.Show("No Receiver Number selected", "Jalnerel Addin")
                 End If
