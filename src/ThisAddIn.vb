@@ -30,12 +30,11 @@ Public Class ThisAddIn
     End Function
 
     Private Sub ThisAddIn_Startup(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Startup
-        Dim t As Office.MsoControlType = Office.MsoControlType.msoControlButton
         ' Before:=1 puts the button first in the cell context menu. Temporary:=True keeps it from
         ' being saved with Excel's command bars, so it is added again on each startup.
-        sendSmsButton = CType(Application.CommandBars("Cell").Controls.Add(t, , , 1, True), Office.CommandBarButton)
+        sendSmsButton = CType(Application.CommandBars("Cell").Controls.Add(Office.MsoControlType.msoControlButton, , , 1, True), Office.CommandBarButton)
         sendSmsButton.Style = Office.MsoButtonStyle.msoButtonIconAndCaption
-        sendSmsButton.Caption() = "Send Sms(Jalnerel)"
+        sendSmsButton.Caption = "Send Sms(Jalnerel)"
         sendSmsButton.Tag = "0"
         sendSmsButton.Picture = getImage()
         AddHandler Application.SheetSelectionChange, AddressOf OnChangeSelection
@@ -49,10 +48,9 @@ Public Class ThisAddIn
     Private Function getImage() As stdole.IPictureDisp
         Dim bm As stdole.IPictureDisp = Nothing
         Try
-            Dim ic As System.Drawing.Icon = My.Resources.Resources.jalnerel
             ' The ImageList turns the Icon into an Image, which is the type ConvertImage accepts.
             Dim ims As New ImageList()
-            ims.Images.Add(ic)
+            ims.Images.Add(My.Resources.jalnerel)
             bm = ConvertImage.Convert(ims.Images(0))
         Catch ex As Exception
             MessageBox.Show(ex.Message)
